@@ -9,8 +9,8 @@ Partial Public Class CompressIT
     ''' These are the CheckBox_Replace captions: index 0 for the folder target page and index 1 for
     ''' the single-file page.
     ''' </summary>
-    Private Shared My_CheckBox_Replace_Text0 As String      'strings need to translate
-    Private Shared My_CheckBox_Replace_Text1 As String      '     "       "       "
+    Private Shared My_CheckBox_Replace_Text0 As String = "Bestehendes Archiv ersetzen"      'strings need to translate
+    Private Shared My_CheckBox_Replace_Text1 As String = "Bestehende Archive ersetzen"      '     "       "       "
 
     '###############################################################################################################################################################
     ' Aktivitäten beim Start
@@ -257,15 +257,14 @@ Partial Public Class CompressIT
     '###############################################################################################################################################################
     Private Sub CheckedListBox_Path_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckedListBox_Path.SelectedIndexChanged
 
-        ' The selected item and the item that ends up checked are not always the same. Selecting
-        ' item 0 checks item 1, and selecting item 1 checks item 0.
+        ' The selected item ends up checked and the other two clear.
         If sender.SelectedItem = CheckedListBox_Path.Items(0) Then
-            CheckedListBox_Path.SetItemCheckState(0, CheckState.Unchecked)           'Ordner und Unterordner
-            CheckedListBox_Path.SetItemCheckState(1, CheckState.Checked)
+            CheckedListBox_Path.SetItemCheckState(0, CheckState.Checked)           'Ordner und Unterordner
+            CheckedListBox_Path.SetItemCheckState(1, CheckState.Unchecked)
             CheckedListBox_Path.SetItemCheckState(2, CheckState.Unchecked)
         ElseIf sender.SelectedItem = CheckedListBox_Path.Items(1) Then
-            CheckedListBox_Path.SetItemCheckState(0, CheckState.Checked)
-            CheckedListBox_Path.SetItemCheckState(1, CheckState.Unchecked)
+            CheckedListBox_Path.SetItemCheckState(0, CheckState.Unchecked)
+            CheckedListBox_Path.SetItemCheckState(1, CheckState.Checked)
             CheckedListBox_Path.SetItemCheckState(2, CheckState.Unchecked)
         ElseIf sender.SelectedItem = CheckedListBox_Path.Items(2) Then
             CheckedListBox_Path.SetItemCheckState(0, CheckState.Unchecked)
@@ -283,10 +282,10 @@ Partial Public Class CompressIT
     Private Sub CheckedListBox_Path_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles CheckedListBox_Path.MouseClick
 
         If sender.SelectedItem = CheckedListBox_Path.Items(0) Then
-            CheckedListBox_Path.SetItemCheckState(0, CheckState.Unchecked)
+            CheckedListBox_Path.SetItemCheckState(1, CheckState.Unchecked)
             CheckedListBox_Path.SetItemCheckState(2, CheckState.Unchecked)
         ElseIf sender.SelectedItem = CheckedListBox_Path.Items(1) Then
-            CheckedListBox_Path.SetItemCheckState(1, CheckState.Unchecked)
+            CheckedListBox_Path.SetItemCheckState(0, CheckState.Unchecked)
             CheckedListBox_Path.SetItemCheckState(2, CheckState.Unchecked)
         ElseIf sender.SelectedItem = CheckedListBox_Path.Items(2) Then
             CheckedListBox_Path.SetItemCheckState(0, CheckState.Unchecked)

@@ -83,13 +83,13 @@ ErrorHandler:
         Dim objDropedArcFile() As String = e.Data.GetData(DataFormats.FileDrop)
         Dim objDropedZielFile() As String = e.Data.GetData(DataFormats.FileDrop)
         ' Both arrays hold the same dropped paths. LastIndexOf is zero-based and Left takes a
-        ' count, so the folder stops before the last backslash: "C:\a\b.zip" gives index 4 and
+        ' count, so the folder stops before the last separator: "C:\a\b.zip" gives index 4 and
         ' folder "C:\a". The folder is set before the name so the existing-archive check below
         ' sees the new folder.
-        ZielFolder_TextBox.Text = Strings.Left(objDropedZielFile(0), objDropedArcFile(0).LastIndexOf("\"))
-        ' Mid is one-based, so index + 2 starts just after the backslash: "C:\a\b.zip" gives
+        ZielFolder_TextBox.Text = Strings.Left(objDropedZielFile(0), objDropedArcFile(0).LastIndexOf(Path.DirectorySeparatorChar))
+        ' Mid is one-based, so index + 2 starts just after the separator: "C:\a\b.zip" gives
         ' "b.zip".
-        ZIPFileName_TextBox.Text = Mid(objDropedArcFile(0), objDropedArcFile(0).LastIndexOf("\") + 2)
+        ZIPFileName_TextBox.Text = Mid(objDropedArcFile(0), objDropedArcFile(0).LastIndexOf(Path.DirectorySeparatorChar) + 2)
 
     End Sub
     Private Sub ZIPFileName_TextBox_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles ZIPFileName_TextBox.DragEnter

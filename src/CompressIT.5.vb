@@ -46,7 +46,7 @@ Partial Public Class CompressIT
         My_FileCountZipped = 0
         'Single Zip File
         If TabControl_Ziel.SelectedIndex = 0 Then
-            My_ArchivFile = ZielFolder_TextBox.Text & "\" & ZIPFileName_TextBox.Text
+            My_ArchivFile = ZielFolder_TextBox.Text & Path.DirectorySeparatorChar & ZIPFileName_TextBox.Text
             ' An existing archive is opened and added to unless Replace is checked. With Replace,
             ' a new archive is built and saved under the same name.
             If File.Exists(My_ArchivFile) And CheckBox_Replace.Checked = False Then
@@ -163,6 +163,9 @@ Partial Public Class CompressIT
 
                     For Each myfile_x As String In Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.AllDirectories)
                         MyERMFolder = myfile_x
+                        ' Each archive sits next to its file and keeps the full name, so
+                        ' "report.txt" becomes "report.txt.zip".
+                        My_ArchivFile = MyERMFolder & ".zip"
                         If File.Exists(My_ArchivFile) And CheckBox_Replace.Checked = False Then
                             My_Zipper = ZipFile.Read(My_ArchivFile)
                             My_Zipper.Comment = My_ZipComment_Text & " " & My_ZipCommentUpdate_Text & " " & Date.Now.ToString("G")
@@ -182,9 +185,6 @@ Partial Public Class CompressIT
                         If MyERMFolder <> My_ArchivFile And MyERMFolder <> My.Application.Info.DirectoryPath & "\CompressIT.log" And Microsoft.VisualBasic.Right(MyERMFolder, 4).ToUpper <> ".ZIP" Then
 
                             My_FileCount += 1
-                            ' Each archive sits next to its file and keeps the full name, so
-                            ' "report.txt" becomes "report.txt.zip".
-                            My_ArchivFile = MyERMFolder & ".zip"
                             If File.GetLastWriteTime(MyERMFolder) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked = True And File.GetLastAccessTime(MyERMFolder) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked = True And File.GetCreationTime(MyERMFolder) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked = True Then
                                 CurrentFileZipper(MyERMFolder)
                             ElseIf File.GetLastWriteTime(MyERMFolder) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And File.GetLastAccessTime(MyERMFolder) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And CheckBox_DateCreated.Checked = False Then
@@ -217,6 +217,7 @@ Partial Public Class CompressIT
                 Else
                     For Each myfile_x As String In Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.TopDirectoryOnly)
                         MyFolder = myfile_x
+                        My_ArchivFile = MyFolder & ".zip"
                         If File.Exists(My_ArchivFile) And CheckBox_Replace.Checked = False Then
                             My_Zipper = ZipFile.Read(My_ArchivFile)
                             My_Zipper.Comment = My_ZipComment_Text & " " & My_ZipCommentUpdate_Text & " " & Date.Now.ToString("G")
@@ -232,7 +233,6 @@ Partial Public Class CompressIT
                         If MyFolder <> My_ArchivFile And MyFolder <> My.Application.Info.DirectoryPath & "\CompressIT.log" And Microsoft.VisualBasic.Right(MyFolder, 4).ToUpper <> ".ZIP" Then
 
                             My_FileCount += 1
-                            My_ArchivFile = MyFolder & ".zip"
                             If File.GetLastWriteTime(MyFolder) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked = True And File.GetLastAccessTime(MyFolder) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked = True And File.GetCreationTime(MyFolder) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked = True Then
                                 CurrentFileZipper(MyFolder)
                             ElseIf File.GetLastWriteTime(MyFolder) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And File.GetLastAccessTime(MyFolder) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And CheckBox_DateCreated.Checked = False Then
@@ -274,10 +274,10 @@ Partial Public Class CompressIT
                     For Each lordnername As String In Directory.GetDirectories(StartFolder_TextBox.Text, "*", System.IO.SearchOption.AllDirectories)
                         Dim MySubFolder As String
                         MySubFolder = lordnername
-                        files2 = Split(MySubFolder, "\")
+                        files2 = Split(MySubFolder, Path.DirectorySeparatorChar)
                         ' The archive is named after the folder and placed inside it: for
                         ' "D:\Data\Reports" it is "D:\Data\Reports\Reports.zip".
-                        My_ArchivFile = MySubFolder & "\" & files2(files2.Length - 1) & ".zip"
+                        My_ArchivFile = MySubFolder & Path.DirectorySeparatorChar & files2(files2.Length - 1) & ".zip"
                         If File.Exists(My_ArchivFile) And CheckBox_Replace.Checked = False Then
                             My_Zipper = ZipFile.Read(My_ArchivFile)
                             My_Zipper.Comment = My_ZipComment_Text & " " & My_ZipCommentUpdate_Text & " " & Date.Now.ToString("G")
@@ -345,11 +345,11 @@ Partial Public Class CompressIT
                 ' The start folder always gets its own archive of its direct files, whether or not
                 ' the subfolders were done above. For "D:\Data\Reports" the archive is
                 ' "D:\Data\Reports\Reports.zip".
-                files2 = Split(StartFolder_TextBox.Text, "\")
-                If Microsoft.VisualBasic.Right(StartFolder_TextBox.Text, 1) = "\" Then
+                files2 = Split(StartFolder_TextBox.Text, Path.DirectorySeparatorChar)
+                If Microsoft.VisualBasic.Right(StartFolder_TextBox.Text, 1) = Path.DirectorySeparatorChar Then
                     My_ArchivFile = StartFolder_TextBox.Text & files2(files2.Length - 1) & ".zip"
                 Else
-                    My_ArchivFile = StartFolder_TextBox.Text & "\" & files2(files2.Length - 1) & ".zip"
+                    My_ArchivFile = StartFolder_TextBox.Text & Path.DirectorySeparatorChar & files2(files2.Length - 1) & ".zip"
                 End If
 
                 If File.Exists(My_ArchivFile) And CheckBox_Replace.Checked = False Then

@@ -43,7 +43,7 @@ Partial Public Class CompressIT
         ' mode two files with one name from different folders leave only the last one. For
         ' relative mode the start folder text must prefix the file path without a trailing
         ' backslash. Example: "C:\Data" has length 7, so Mid from position 9 of
-        ' "C:\Data\Sub\a.txt" gives "Sub\a.txt". The text before its last backslash, "Sub",
+        ' "C:\Data\Sub\a.txt" gives "Sub\a.txt". The text before its last separator, "Sub",
         ' becomes the folder inside the archive.
         If CheckedListBox_Path.GetItemCheckState(0) = CheckState.Checked Then
 
@@ -61,11 +61,11 @@ Partial Public Class CompressIT
             'Die Datei wird in der ZIP-Datei also inklusive des vom Startpfad relativen
             'vorhandenen Pfades abgelegt
 
-            If InStr(Mid(My_FileToZip, StartFolder_TextBox.Text.Length + 2), "\") <> 0 Then
+            If InStr(Mid(My_FileToZip, StartFolder_TextBox.Text.Length + 2), Path.DirectorySeparatorChar) <> 0 Then
 
                 'In der Datei ist noch ein Pfad versteckt, also muss dieser mit angegeben werden
 
-                My_Zipper.UpdateFile(My_FileToZip, VB.Left(Mid(My_FileToZip, StartFolder_TextBox.Text.Length + 2), Mid(My_FileToZip, StartFolder_TextBox.Text.Length + 2).LastIndexOf("\")))
+                My_Zipper.UpdateFile(My_FileToZip, VB.Left(Mid(My_FileToZip, StartFolder_TextBox.Text.Length + 2), Mid(My_FileToZip, StartFolder_TextBox.Text.Length + 2).LastIndexOf(Path.DirectorySeparatorChar)))
 
             Else
 

@@ -31,4 +31,18 @@ Friend Module Helpers
         Return form
     End Function
 
+    ''' <summary>Clicks Start as a user does and lets the form finish its work.</summary>
+    Friend Sub ClickStart(ByVal form As CompressIT)
+        Assert.True(form.Button_Start.Enabled, "Start ist gesperrt")
+        form.Button_Start.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>The entry names of an archive, in the order they are stored.</summary>
+    Friend Function Entries(ByVal archive As String) As String()
+        Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(archive)
+            Return zip.Entries.Select(Function(entry) entry.FileName).ToArray()
+        End Using
+    End Function
+
 End Module

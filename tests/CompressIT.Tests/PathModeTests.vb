@@ -1,0 +1,49 @@
+Imports System.Reflection
+
+Public Class PathModeTests
+
+    Private Shared Sub ClickItem(ByVal list As CheckedListBox, ByVal index As Integer)
+        list.SelectedIndex = index
+        GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+    End Sub
+
+    <Fact>
+    Public Sub PathListBehavesLikeRadioButtons()
+        Dim form As CompressIT = ShowMainForm()
+        Try
+            For Each clicked As Integer In {0, 1, 2, 0}
+                ClickItem(form.CheckedListBox_Path, clicked)
+                For item As Integer = 0 To 2
+                    Assert.Equal(item = clicked, form.CheckedListBox_Path.GetItemChecked(item))
+                Next
+            Next
+        Finally
+            form.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PathModesStoreFullRelativeOrNoPaths()
+        Dim folder As String = NewFolder()
+        Dim target As String = NewFolder()
+        OldFile(Path.Combine(folder, "sub", "c.txt"))
+        For mode As Integer = 0 To 2
+            Dim form As CompressIT = ShowMainForm()
+            Try
+                form.StartFolder_TextBox.Text = folder
+                form.ZielFolder_TextBox.Text = target
+                form.ZIPFileName_TextBox.Text = mode & ".zip"
+                form.CheckBox_SubFolder.Checked = True
+                ClickItem(form.CheckedListBox_Path, mode)
+                ClickStart(form)
+            Finally
+                form.Close()
+            End Try
+        Next
+        Dim full As String = folder.Substring(Path.GetPathRoot(folder).Length).Replace("\", "/")
+        Assert.Equal({full & "/sub/c.txt"}, Entries(Path.Combine(target, "0.zip")))
+        Assert.Equal({"sub/c.txt"}, Entries(Path.Combine(target, "1.zip")))
+        Assert.Equal({"c.txt"}, Entries(Path.Combine(target, "2.zip")))
+    End Sub
+
+End Class
