@@ -1,16 +1,13 @@
 Public Class ArchiveTests
 
     Private Shared Sub Pack(ByVal folder As String, ByVal replace As Boolean)
-        Dim form As CompressIT = ShowMainForm()
-        Try
-            form.StartFolder_TextBox.Text = folder
-            form.ZielFolder_TextBox.Text = folder
-            form.ZIPFileName_TextBox.Text = "x.zip"
-            form.CheckBox_Replace.Checked = replace
-            ClickStart(form)
-        Finally
-            form.Close()
-        End Try
+        WithMainForm(Sub(form)
+                         form.StartFolder_TextBox.Text = folder
+                         form.ZielFolder_TextBox.Text = folder
+                         form.ZIPFileName_TextBox.Text = "x.zip"
+                         form.CheckBox_Replace.Checked = replace
+                         ClickStart(form)
+                     End Sub)
     End Sub
 
     <Fact>
@@ -21,20 +18,17 @@ Public Class ArchiveTests
         OldFile(Path.Combine(folder, "b.log"))
         OldFile(Path.Combine(folder, "sub", "c.txt"))
         File.WriteAllText(Path.Combine(folder, "new.txt"), "neu")
-        Dim form As CompressIT = ShowMainForm()
-        Try
-            form.StartFolder_TextBox.Text = folder
-            form.SuchString_TextBox.Text = "*.txt"
-            form.ZielFolder_TextBox.Text = target
-            form.ZIPFileName_TextBox.Text = "t.zip"
-            Assert.Equal(Color.Black, form.ZIPFileName_TextBox.ForeColor)
-            ClickStart(form)
-            Assert.Equal("1 von 2 durchsuchten Dateien wurden gezippt.", form.StatusLabel.Text)
-            Assert.Equal(Color.Blue, form.ZIPFileName_TextBox.ForeColor)
-            Assert.True(form.CheckBox_Replace.Enabled)
-        Finally
-            form.Close()
-        End Try
+        WithMainForm(Sub(form)
+                         form.StartFolder_TextBox.Text = folder
+                         form.SuchString_TextBox.Text = "*.txt"
+                         form.ZielFolder_TextBox.Text = target
+                         form.ZIPFileName_TextBox.Text = "t.zip"
+                         Assert.Equal(Color.Black, form.ZIPFileName_TextBox.ForeColor)
+                         ClickStart(form)
+                         Assert.Equal("1 von 2 durchsuchten Dateien wurden gezippt.", form.StatusLabel.Text)
+                         Assert.Equal(Color.Blue, form.ZIPFileName_TextBox.ForeColor)
+                         Assert.True(form.CheckBox_Replace.Enabled)
+                     End Sub)
         Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(Path.Combine(target, "t.zip"))
             Assert.Equal({"a.txt"}, zip.EntryFileNames.ToArray())
             Assert.StartsWith("Dieses Archiv wurde durch das Programm CompressIT erstellt", zip.Comment)
@@ -59,18 +53,58 @@ Public Class ArchiveTests
 
     <Fact>
     Public Sub ReplaceCaptionFollowsTheTab()
-        Dim form As CompressIT = ShowMainForm()
-        Try
-            Assert.Equal("Bestehendes Archiv ersetzen", form.CheckBox_Replace.Text)
-            form.TabControl_Ziel.SelectedIndex = 1
-            Application.DoEvents()
-            Assert.Equal("Bestehende Archive ersetzen", form.CheckBox_Replace.Text)
-            form.TabControl_Ziel.SelectedIndex = 0
-            Application.DoEvents()
-            Assert.Equal("Bestehendes Archiv ersetzen", form.CheckBox_Replace.Text)
-        Finally
-            form.Close()
-        End Try
+        WithMainForm(Sub(form)
+                         Assert.Equal("Bestehendes Archiv ersetzen", form.CheckBox_Replace.Text)
+                         form.TabControl_Ziel.SelectedIndex = 1
+                         Application.DoEvents()
+                         Assert.Equal("Bestehende Archive ersetzen", form.CheckBox_Replace.Text)
+                         form.TabControl_Ziel.SelectedIndex = 0
+                         Application.DoEvents()
+                         Assert.Equal("Bestehendes Archiv ersetzen", form.CheckBox_Replace.Text)
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SplitArchiveWritesSegmentsOfTheGivenSize()
+        Dim folder As String = NewFolder()
+        Dim target As String = NewFolder()
+        Dim data(150 * 1024 - 1) As Byte
+        Call New Random(7).NextBytes(data)
+        File.WriteAllBytes(Path.Combine(folder, "gross.bin"), data)
+        File.SetLastWriteTime(Path.Combine(folder, "gross.bin"), Now.AddDays(-70))
+        WithMainForm(Sub(form)
+                         form.StartFolder_TextBox.Text = folder
+                         form.ZielFolder_TextBox.Text = target
+                         form.ZIPFileName_TextBox.Text = "t.zip"
+                         form.CheckBox_SplitArchive.Checked = True
+                         form.SplitArchive_TextBox.Text = "64"
+                         ClickStart(form)
+                     End Sub)
+        Assert.Equal({"t.z01", "t.z02", "t.zip"}, Directory.GetFiles(target).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray())
+        Assert.Equal(64 * 1024, New FileInfo(Path.Combine(target, "t.z01")).Length)
+        Assert.Equal({"gross.bin"}, Entries(Path.Combine(target, "t.zip")))
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRemovesThePackedFilesAndEmptyFolders()
+        Dim folder As String = NewFolder()
+        Dim target As String = NewFolder()
+        OldFile(Path.Combine(folder, "a.txt"))
+        OldFile(Path.Combine(folder, "sub", "c.txt"))
+        File.WriteAllText(Path.Combine(Directory.CreateDirectory(Path.Combine(folder, "neu")).FullName, "new.txt"), "neu")
+        WithMainForm(Sub(form)
+                         form.StartFolder_TextBox.Text = folder
+                         form.ZielFolder_TextBox.Text = target
+                         form.ZIPFileName_TextBox.Text = "t.zip"
+                         form.CheckBox_SubFolder.Checked = True
+                         form.CheckBox_DeleteFiles.Checked = True
+                         form.CheckBox_RecycleBin.Checked = False
+                         form.CheckBox_DeleteUnusedFolders.Checked = True
+                         ClickStart(form)
+                     End Sub)
+        Assert.Equal({"a.txt", "sub/c.txt"}, Entries(Path.Combine(target, "t.zip")))
+        Assert.Equal({Path.Combine(folder, "neu", "new.txt")}, Directory.GetFiles(folder, "*", SearchOption.AllDirectories))
+        Assert.False(Directory.Exists(Path.Combine(folder, "sub")))
     End Sub
 
 End Class

@@ -12,18 +12,15 @@ Public Class DragDropTests
     Public Sub DroppedFoldersAndArchiveFillTheBoxes()
         Dim folder As String = NewFolder()
         Dim target As String = NewFolder()
-        Dim form As CompressIT = ShowMainForm()
-        Try
-            Drop(form.StartFolder_TextBox, folder)
-            Drop(form.ZielFolder_TextBox, folder)
-            Assert.Equal(folder, form.StartFolder_TextBox.Text)
-            Assert.Equal(folder, form.ZielFolder_TextBox.Text)
-            Drop(form.ZIPFileName_TextBox, Path.Combine(target, "alt.zip"))
-            Assert.Equal(target, form.ZielFolder_TextBox.Text)
-            Assert.Equal("alt.zip", form.ZIPFileName_TextBox.Text)
-        Finally
-            form.Close()
-        End Try
+        WithMainForm(Sub(form)
+                         Drop(form.StartFolder_TextBox, folder)
+                         Drop(form.ZielFolder_TextBox, folder)
+                         Assert.Equal(folder, form.StartFolder_TextBox.Text)
+                         Assert.Equal(folder, form.ZielFolder_TextBox.Text)
+                         Drop(form.ZIPFileName_TextBox, Path.Combine(target, "alt.zip"))
+                         Assert.Equal(target, form.ZielFolder_TextBox.Text)
+                         Assert.Equal("alt.zip", form.ZIPFileName_TextBox.Text)
+                     End Sub)
     End Sub
 
 End Class

@@ -1,8 +1,8 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Shared steps of the tests: a fresh temporary folder, files older than the date filter, and the
-''' main form shown as the program shows it.
+''' Shared steps of the tests: a fresh temporary folder, files older than the date filter, the main
+''' form shown as the program shows it, and the built program run in a copy of its folder.
 ''' </summary>
 Friend Module Helpers
 
@@ -12,24 +12,29 @@ Friend Module Helpers
         Return folder
     End Function
 
-    ''' <summary>Writes a file whose modification, access and creation times lie days in the past.</summary>
-    Friend Function OldFile(ByVal fileName As String, Optional ByVal days As Integer = 70) As String
+    ''' <summary>Writes a file last modified and last accessed the given number of days ago.</summary>
+    Friend Function OldFile(ByVal fileName As String, Optional ByVal modifiedDaysAgo As Integer = 70, Optional ByVal accessedDaysAgo As Integer = 70) As String
         Directory.CreateDirectory(Path.GetDirectoryName(fileName))
         File.WriteAllText(fileName, fileName)
-        Dim time As Date = Now.AddDays(-days)
-        File.SetLastWriteTime(fileName, time)
-        File.SetLastAccessTime(fileName, time)
-        File.SetCreationTime(fileName, time)
+        File.SetLastWriteTime(fileName, Now.AddDays(-modifiedDaysAgo))
+        File.SetLastAccessTime(fileName, Now.AddDays(-accessedDaysAgo))
         Return fileName
     End Function
 
-    ''' <summary>Shows the form's default instance, the one My.Application makes the main form.</summary>
-    Friend Function ShowMainForm() As CompressIT
+    ''' <summary>
+    ''' Shows the form's default instance, the one My.Application makes the main form, runs the
+    ''' steps on it and closes it.
+    ''' </summary>
+    Friend Sub WithMainForm(ByVal steps As Action(Of CompressIT))
         Dim form As CompressIT = Global.CompressIT.My.Forms.CompressIT
         form.Show()
         Application.DoEvents()
-        Return form
-    End Function
+        Try
+            steps(form)
+        Finally
+            form.Close()
+        End Try
+    End Sub
 
     ''' <summary>Clicks Start as a user does and lets the form finish its work.</summary>
     Friend Sub ClickStart(ByVal form As CompressIT)
@@ -38,10 +43,33 @@ Friend Module Helpers
         Application.DoEvents()
     End Sub
 
-    ''' <summary>The entry names of an archive, in the order they are stored.</summary>
+    ''' <summary>The entry names of an archive, sorted.</summary>
     Friend Function Entries(ByVal archive As String) As String()
         Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(archive)
-            Return zip.Entries.Select(Function(entry) entry.FileName).ToArray()
+            Return zip.EntryFileNames.OrderBy(Function(name) name).ToArray()
+        End Using
+    End Function
+
+    ''' <summary>A copy of the built program's folder, where its log and language file live.</summary>
+    Friend Function CopyOfProgram() As String
+        Dim program As String = New Uri(GetType(CompressIT).Assembly.CodeBase).LocalPath
+        Dim folder As String = NewFolder()
+        For Each name As String In Directory.GetFiles(Path.GetDirectoryName(program), "*.dll").Where(Function(f) Path.GetFileName(f) = "DotNetZip.dll" Or Path.GetFileName(f).StartsWith("System.")).Concat({program})
+            File.Copy(name, Path.Combine(folder, Path.GetFileName(name)))
+        Next
+        Return folder
+    End Function
+
+    ''' <summary>
+    ''' Starts the copied program under Mono with the switches and tells whether it closed by itself
+    ''' within the given time; one still open then is ended.
+    ''' </summary>
+    Friend Function RunProgram(ByVal programFolder As String, ByVal switches As String, Optional ByVal seconds As Integer = 60) As Boolean
+        Using program As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(programFolder, "CompressIT.exe") & """ " & switches) With {.UseShellExecute = False})
+            If program.WaitForExit(seconds * 1000) Then Return True
+            program.Kill()
+            program.WaitForExit()
+            Return False
         End Using
     End Function
 

@@ -1,5 +1,15 @@
 Public Class SingleFileTests
 
+    Private Shared Sub PackEach(ByVal folder As String, ByVal choice As Integer)
+        WithMainForm(Sub(form)
+                         form.StartFolder_TextBox.Text = folder
+                         form.CheckBox_SubFolder.Checked = True
+                         form.TabControl_Ziel.SelectedIndex = 1
+                         form.SingleZIP_ComboBox.SelectedIndex = choice
+                         ClickStart(form)
+                     End Sub)
+    End Sub
+
     <Fact>
     Public Sub OneArchivePerFileHoldsThatFileAloneAndSkipsNewFiles()
         Dim folder As String = NewFolder()
@@ -7,20 +17,23 @@ Public Class SingleFileTests
         OldFile(Path.Combine(folder, "a.txt"))
         OldFile(Path.Combine(folder, "sub", "c.txt"))
         File.WriteAllText(Path.Combine(folder, "new.txt"), "neu")
-        Dim form As CompressIT = ShowMainForm()
-        Try
-            form.StartFolder_TextBox.Text = folder
-            form.CheckBox_SubFolder.Checked = True
-            form.TabControl_Ziel.SelectedIndex = 1
-            form.SingleZIP_ComboBox.SelectedIndex = 0
-            ClickStart(form)
-        Finally
-            form.Close()
-        End Try
+        PackEach(folder, 0)
         Assert.Equal({"a.txt"}, Entries(Path.Combine(folder, "a.txt.zip")))
         Assert.Equal({"b.log"}, Entries(Path.Combine(folder, "b.log.zip")))
         Assert.Equal({"c.txt"}, Entries(Path.Combine(folder, "sub", "c.txt.zip")))
         Assert.False(File.Exists(Path.Combine(folder, "new.txt.zip")))
+    End Sub
+
+    <Fact>
+    Public Sub EachFolderGetsAnArchiveOfItsOwnFiles()
+        Dim folder As String = NewFolder()
+        OldFile(Path.Combine(folder, "a.txt"))
+        OldFile(Path.Combine(folder, "sub", "c.txt"))
+        OldFile(Path.Combine(folder, "sub", "deep", "d.txt"))
+        PackEach(folder, 1)
+        Assert.Equal({"a.txt"}, Entries(Path.Combine(folder, Path.GetFileName(folder) & ".zip")))
+        Assert.Equal({"c.txt"}, Entries(Path.Combine(folder, "sub", "sub.zip")))
+        Assert.Equal({"d.txt"}, Entries(Path.Combine(folder, "sub", "deep", "deep.zip")))
     End Sub
 
 End Class
