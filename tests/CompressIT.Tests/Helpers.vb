@@ -64,7 +64,7 @@ Friend Module Helpers
     ''' Starts the copied program under Mono with the switches and tells whether it closed by itself
     ''' within the given time; one still open then is ended.
     ''' </summary>
-    Friend Function RunProgram(ByVal programFolder As String, ByVal switches As String, Optional ByVal seconds As Integer = 60) As Boolean
+    Friend Function RunProgram(ByVal programFolder As String, ByVal switches As String, Optional ByVal seconds As Integer = 30) As Boolean
         Using program As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(programFolder, "CompressIT.exe") & """ " & switches) With {.UseShellExecute = False})
             If program.WaitForExit(seconds * 1000) Then Return True
             program.Kill()
