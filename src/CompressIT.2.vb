@@ -71,6 +71,10 @@ Partial Public Class CompressIT
     Private Shared My_FileCount As Integer = 0                     'Anzahl gefundener Files
     Private Shared My_FileCountFound As Integer = 0                'Anzahl gefundener Files
     Private Shared My_FileCountZipped As Integer = 0               'Anzahl gezippter Files
+    ''' <summary>
+    ''' The files put into an archive in this run. Only these may be deleted afterwards.
+    ''' </summary>
+    Private Shared My_FilesZipped As New System.Collections.Generic.HashSet(Of String)
 
     ''' <summary>
     ''' One ZipFile is created when the class is first used and is shared by every instance, so all

@@ -44,6 +44,7 @@ Partial Public Class CompressIT
         My_FileCount = 0
         My_FileCountFound = 0
         My_FileCountZipped = 0
+        My_FilesZipped.Clear()
         'Single Zip File
         If TabControl_Ziel.SelectedIndex = 0 Then
             My_ArchivFile = ZielFolder_TextBox.Text & Path.DirectorySeparatorChar & ZIPFileName_TextBox.Text
@@ -407,7 +408,8 @@ Partial Public Class CompressIT
         End If
 
         ' Deletion is a separate pass. It lists the files again and applies the same name and date
-        ' rules as archiving, without checking what went into an archive.
+        ' rules as archiving, and deletes only files that went into an archive in this run, so the
+        ' new archives, their split segments and files left out stay.
         If CheckBox_DeleteFiles.Checked Then
             ProgressBar_Label.Text = My_StatusDeleteFiles_Text
             StatusLabel.Text = My_StatusDeleteFiles_Text
@@ -418,7 +420,7 @@ Partial Public Class CompressIT
                 Dim files2 As Integer = Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.AllDirectories).Length
                 For Each mylfdatei As String In Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.AllDirectories)
                     MyFile = mylfdatei
-                    If MyFile <> My_ArchivFile And MyFile <> My.Application.Info.DirectoryPath & "\CompressIT.log" Then
+                    If MyFile <> My_ArchivFile And MyFile <> My.Application.Info.DirectoryPath & "\CompressIT.log" And My_FilesZipped.Contains(MyFile) Then
                         If File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked = True And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked = True And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked = True Then
                             CurrentFileDeleter(MyFile)
                         ElseIf File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And CheckBox_DateCreated.Checked = False Then
@@ -445,7 +447,7 @@ Partial Public Class CompressIT
                 Dim files2 As Integer = Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.TopDirectoryOnly).Length
                 For Each mylfdatei As String In Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.TopDirectoryOnly)
                     MyFile = mylfdatei
-                    If MyFile <> My_ArchivFile And MyFile <> My.Application.Info.DirectoryPath & "\CompressIT.log" Then
+                    If MyFile <> My_ArchivFile And MyFile <> My.Application.Info.DirectoryPath & "\CompressIT.log" And My_FilesZipped.Contains(MyFile) Then
                         If File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked = True And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked = True And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked = True Then
                             CurrentFileDeleter(MyFile)
                         ElseIf File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And CheckBox_DateCreated.Checked = False Then
@@ -525,7 +527,7 @@ Partial Public Class CompressIT
 
         StatusLabel.Text = My_FileCountZipped & " " & My_LogFileVon_Text & " " & My_FileCountFound & " " & My_LogFileZipped_Text
 
-' This is the common exit, reached after a normal run and from the file-size error. It restores
+' This is the common exit, reached after a normal run, from the file-size error and on Abort. It restores
 ' the form for the next run.
 END_Button_Start:
         ZIPFileName_TextBox_TextChanged("Start_Button", e)
@@ -569,7 +571,7 @@ ERR_Button_Start:
             End If
 
             ' For any other error, Retry repeats the failing statement and Ignore goes on with the
-            ' next one. Abort leaves the method without passing END_Button_Start.
+            ' next one. Abort ends the run at the common exit, like the file-size error.
             Dim MyErrorMessage As Object = MsgBox(My_ErrorInModul & "Button_Start" & My_ErrorNumber & ":" & " " & Err.Number & "; " & My_ErrorDescription & ":" & " " & Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.AbortRetryIgnore, My_ErrorInModul & " " & "ButtonStart")
             If MyErrorMessage = MsgBoxResult.Retry Then
                 ' If the cause persists, the same statement fails again and this dialog returns.
@@ -578,6 +580,8 @@ ERR_Button_Start:
             If MyErrorMessage = MsgBoxResult.Ignore Then
                 Resume Next
             End If
+            Err.Clear()
+            GoTo END_Button_Start
         Else
 
         End If

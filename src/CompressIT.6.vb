@@ -83,9 +83,17 @@ Partial Public Class CompressIT
             'Keine Pfadangabe soll für die für Zip-Datei verwendet werden - alle Dateien
             'werden direkt im Root der Archiv-Datei abgelegt
 
+            ' A file of the same name packed before in this run is replaced here. It is then no
+            ' longer in the archive, so it must not be deleted.
+            If My_Zipper(Path.GetFileName(My_FileToZip)) IsNot Nothing AndAlso My_Zipper(Path.GetFileName(My_FileToZip)).Source = ZipEntrySource.FileSystem Then
+                For Each My_ZippedFile As String In My_FilesZipped.ToArray
+                    If String.Compare(Path.GetFileName(My_ZippedFile), Path.GetFileName(My_FileToZip), True) = 0 Then My_FilesZipped.Remove(My_ZippedFile)
+                Next
+            End If
             My_Zipper.UpdateFile(My_FileToZip, "")
 
         End If
+        My_FilesZipped.Add(My_FileToZip)
 
 ' There is no Exit Sub before this label, so the normal path reaches it too, and Err.Number = 0
 ' marks success.

@@ -79,6 +79,13 @@ Public Class ArchiveTests
                          form.CheckBox_SplitArchive.Checked = True
                          form.SplitArchive_TextBox.Text = "64"
                          ClickStart(form)
+                         ' A size too large for a segment raises an error; Abort ends the run and
+                         ' gives the Start button back.
+                         form.SplitArchive_TextBox.Text = "3000000"
+                         AnswerDialog(DialogResult.Abort)
+                         ClickStart(form)
+                         Assert.True(form.Button_Start.Visible And form.Button_Start.Enabled)
+                         Assert.False(form.ProgressBar.Visible)
                      End Sub)
         Assert.Equal({"t.z01", "t.z02", "t.zip"}, Directory.GetFiles(target).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray())
         Assert.Equal(64 * 1024, New FileInfo(Path.Combine(target, "t.z01")).Length)
@@ -105,6 +112,52 @@ Public Class ArchiveTests
         Assert.Equal({"a.txt", "sub/c.txt"}, Entries(Path.Combine(target, "t.zip")))
         Assert.Equal({Path.Combine(folder, "neu", "new.txt")}, Directory.GetFiles(folder, "*", SearchOption.AllDirectories))
         Assert.False(Directory.Exists(Path.Combine(folder, "sub")))
+    End Sub
+
+    <Fact>
+    Public Sub DeleteSparesNewArchivesTheirSegmentsAndAFileReplacedByOneOfTheSameName()
+        Dim folder As String = NewFolder()
+        OldFile(Path.Combine(folder, "a.txt"))
+        OldFile(Path.Combine(folder, "b.txt"))
+        WithMainForm(Sub(form)
+                         form.StartFolder_TextBox.Text = folder
+                         form.TabControl_Ziel.SelectedIndex = 1
+                         form.SingleZIP_ComboBox.SelectedIndex = 0
+                         form.CheckBox_DateLastModify.Checked = False
+                         form.CheckBox_DeleteFiles.Checked = True
+                         form.CheckBox_RecycleBin.Checked = False
+                         ClickStart(form)
+                     End Sub)
+        Assert.Equal({"a.txt.zip", "b.txt.zip"}, Directory.GetFiles(folder).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray())
+
+        ' One split archive inside the start folder, files stored without paths.
+        folder = NewFolder()
+        OldFile(Path.Combine(folder, "p", "x.txt"))
+        OldFile(Path.Combine(folder, "q", "x.txt"))
+        Dim data(150 * 1024 - 1) As Byte
+        Call New Random(7).NextBytes(data)
+        File.WriteAllBytes(Path.Combine(folder, "gross.bin"), data)
+        WithMainForm(Sub(form)
+                         form.StartFolder_TextBox.Text = folder
+                         form.ZielFolder_TextBox.Text = folder
+                         form.ZIPFileName_TextBox.Text = "t.zip"
+                         form.CheckBox_SubFolder.Checked = True
+                         ClickItem(form.CheckedListBox_Path, 2)
+                         form.CheckBox_SplitArchive.Checked = True
+                         form.SplitArchive_TextBox.Text = "64"
+                         form.CheckBox_DateLastModify.Checked = False
+                         form.CheckBox_DeleteFiles.Checked = True
+                         form.CheckBox_RecycleBin.Checked = False
+                         ClickStart(form)
+                     End Sub)
+        Dim left As String() = Directory.GetFiles(folder, "*", SearchOption.AllDirectories)
+        Assert.Equal({"t.z01", "t.z02", "t.zip", "x.txt"}, left.Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray())
+        Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(Path.Combine(folder, "t.zip"))
+            Assert.Equal({"gross.bin", "x.txt"}, zip.EntryFileNames.OrderBy(Function(f) f).ToArray())
+            Dim packed As New MemoryStream()
+            zip("x.txt").Extract(packed)
+            Assert.NotEqual(File.ReadAllText(left.Single(Function(f) f.EndsWith("x.txt"))), Text.Encoding.UTF8.GetString(packed.ToArray()))
+        End Using
     End Sub
 
 End Class

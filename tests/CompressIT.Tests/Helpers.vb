@@ -43,6 +43,27 @@ Friend Module Helpers
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Selects an item of the path list and clicks it, as a user does.</summary>
+    Friend Sub ClickItem(ByVal list As CheckedListBox, ByVal index As Integer)
+        list.SelectedIndex = index
+        GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+    End Sub
+
+    ''' <summary>Answers the next modal dialog, such as an error message box, with the given button.</summary>
+    Friend Sub AnswerDialog(ByVal answer As DialogResult)
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each dialog As Form In Application.OpenForms
+                                       If dialog.Modal Then
+                                           timer.Dispose()
+                                           dialog.DialogResult = answer
+                                           Exit For
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+    End Sub
+
     ''' <summary>The entry names of an archive, sorted.</summary>
     Friend Function Entries(ByVal archive As String) As String()
         Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(archive)

@@ -1,11 +1,4 @@
-Imports System.Reflection
-
 Public Class PathModeTests
-
-    Private Shared Sub ClickItem(ByVal list As CheckedListBox, ByVal index As Integer)
-        list.SelectedIndex = index
-        GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
-    End Sub
 
     <Fact>
     Public Sub PathListBehavesLikeRadioButtons()

@@ -1,9 +1,9 @@
 Public Class SingleFileTests
 
-    Private Shared Sub PackEach(ByVal folder As String, ByVal choice As Integer)
+    Private Shared Sub PackEach(ByVal folder As String, ByVal choice As Integer, Optional ByVal subFolders As Boolean = True)
         WithMainForm(Sub(form)
                          form.StartFolder_TextBox.Text = folder
-                         form.CheckBox_SubFolder.Checked = True
+                         form.CheckBox_SubFolder.Checked = subFolders
                          form.TabControl_Ziel.SelectedIndex = 1
                          form.SingleZIP_ComboBox.SelectedIndex = choice
                          ClickStart(form)
@@ -22,6 +22,13 @@ Public Class SingleFileTests
         Assert.Equal({"b.log"}, Entries(Path.Combine(folder, "b.log.zip")))
         Assert.Equal({"c.txt"}, Entries(Path.Combine(folder, "sub", "c.txt.zip")))
         Assert.False(File.Exists(Path.Combine(folder, "new.txt.zip")))
+
+        folder = NewFolder()
+        OldFile(Path.Combine(folder, "b.log"))
+        OldFile(Path.Combine(folder, "a.txt"))
+        PackEach(folder, 0, False)
+        Assert.Equal({"a.txt"}, Entries(Path.Combine(folder, "a.txt.zip")))
+        Assert.Equal({"b.log"}, Entries(Path.Combine(folder, "b.log.zip")))
     End Sub
 
     <Fact>
