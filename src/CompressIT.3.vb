@@ -62,10 +62,11 @@ Partial Public Class CompressIT
             ' 4 is the unit (H, D, M or Y) and the number starts at character 5. For example,
             ' "/A:D7" sets the last-access date to seven days before now.
             For I = 0 To Teil.Length - 1
-                If Strings.Left(Teil(I), 2).ToUpper = "/A" Then
+                If Strings.Left(Teil(I), 2).ToUpper = "/A" And IsNumeric(Strings.Mid(Teil(I), 5)) Then
                     If Strings.Mid(Teil(I), 4, 1).ToUpper = "H" Then
                         ' The date switches /A, /E and /M change only the picker value. The
-                        ' checkbox that enables each date filter is left as it is.
+                        ' checkbox that enables each date filter is left as it is. A date switch
+                        ' without a number is ignored.
                         DateTimePicker_LastAccess.Value = Now.AddHours(-CDbl(Strings.Mid(Teil(I), 5)))
                     ElseIf Strings.Mid(Teil(I), 4, 1).ToUpper = "D" Then
                         DateTimePicker_LastAccess.Value = Now.AddDays(-CDbl(Strings.Mid(Teil(I), 5)))
@@ -84,7 +85,7 @@ Partial Public Class CompressIT
                     If Strings.Mid(Teil(I), 4).ToUpper = "Y" Then CheckBox_DeleteFiles.Checked = True
                     If Strings.Mid(Teil(I), 4).ToUpper = "N" Then CheckBox_DeleteFiles.Checked = False
 
-                ElseIf Strings.Left(Teil(I), 2).ToUpper = "/E" Then
+                ElseIf Strings.Left(Teil(I), 2).ToUpper = "/E" And IsNumeric(Strings.Mid(Teil(I), 5)) Then
                     If Strings.Mid(Teil(I), 4, 1).ToUpper = "H" Then
                         DateTimePicker_Created.Value = Now.AddHours(-CDbl(Strings.Mid(Teil(I), 5)))
                     ElseIf Strings.Mid(Teil(I), 4, 1).ToUpper = "D" Then
@@ -99,7 +100,7 @@ Partial Public Class CompressIT
                     If Strings.Mid(Teil(I), 4).ToUpper = "Y" Then CheckBox_DeleteUnusedFolders.Checked = True
                     If Strings.Mid(Teil(I), 4).ToUpper = "N" Then CheckBox_DeleteUnusedFolders.Checked = False
 
-                ElseIf Strings.Left(Teil(I), 2).ToUpper = "/M" Then
+                ElseIf Strings.Left(Teil(I), 2).ToUpper = "/M" And IsNumeric(Strings.Mid(Teil(I), 5)) Then
                     If Strings.Mid(Teil(I), 4, 1).ToUpper = "H" Then
                         DateTimePicker_LastModify.Value = Now.AddHours(-CDbl(Strings.Mid(Teil(I), 5)))
                     ElseIf Strings.Mid(Teil(I), 4, 1).ToUpper = "D" Then

@@ -348,7 +348,7 @@ Partial Public Class CompressIT
                 ' "D:\Data\Reports\Reports.zip".
                 files2 = Split(StartFolder_TextBox.Text, Path.DirectorySeparatorChar)
                 If Microsoft.VisualBasic.Right(StartFolder_TextBox.Text, 1) = Path.DirectorySeparatorChar Then
-                    My_ArchivFile = StartFolder_TextBox.Text & files2(files2.Length - 1) & ".zip"
+                    My_ArchivFile = StartFolder_TextBox.Text & files2(files2.Length - 2) & ".zip"
                 Else
                     My_ArchivFile = StartFolder_TextBox.Text & Path.DirectorySeparatorChar & files2(files2.Length - 1) & ".zip"
                 End If

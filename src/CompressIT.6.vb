@@ -264,6 +264,7 @@ L9_My_SaveProgress:
 
         My_Sprachdatei_Reader = FileIO.FileSystem.OpenTextFileReader(My_Sprachdatei)
 
+        Using My_Sprachdatei_Reader
         With My_Sprachdatei_Reader
 
             Menue_Datei.Text = .ReadLine
@@ -359,6 +360,7 @@ L9_My_SaveProgress:
 
             .Close()
         End With
+        End Using
 
     End Sub
 
