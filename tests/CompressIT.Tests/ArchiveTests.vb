@@ -68,10 +68,7 @@ Public Class ArchiveTests
     Public Sub SplitArchiveWritesSegmentsOfTheGivenSize()
         Dim folder As String = NewFolder()
         Dim target As String = NewFolder()
-        Dim data(150 * 1024 - 1) As Byte
-        Call New Random(7).NextBytes(data)
-        File.WriteAllBytes(Path.Combine(folder, "gross.bin"), data)
-        File.SetLastWriteTime(Path.Combine(folder, "gross.bin"), Now.AddDays(-70))
+        BigOldFile(Path.Combine(folder, "gross.bin"))
         WithMainForm(Sub(form)
                          form.StartFolder_TextBox.Text = folder
                          form.ZielFolder_TextBox.Text = target
@@ -87,7 +84,7 @@ Public Class ArchiveTests
                          Assert.True(form.Button_Start.Visible And form.Button_Start.Enabled)
                          Assert.False(form.ProgressBar.Visible)
                      End Sub)
-        Assert.Equal({"t.z01", "t.z02", "t.zip"}, Directory.GetFiles(target).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray())
+        Assert.Equal({"t.z01", "t.z02", "t.zip"}, FileNames(Directory.GetFiles(target)))
         Assert.Equal(64 * 1024, New FileInfo(Path.Combine(target, "t.z01")).Length)
         Assert.Equal({"gross.bin"}, Entries(Path.Combine(target, "t.zip")))
     End Sub
@@ -128,15 +125,13 @@ Public Class ArchiveTests
                          form.CheckBox_RecycleBin.Checked = False
                          ClickStart(form)
                      End Sub)
-        Assert.Equal({"a.txt.zip", "b.txt.zip"}, Directory.GetFiles(folder).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray())
+        Assert.Equal({"a.txt.zip", "b.txt.zip"}, FileNames(Directory.GetFiles(folder)))
 
         ' One split archive inside the start folder, files stored without paths.
         folder = NewFolder()
         OldFile(Path.Combine(folder, "p", "x.txt"))
         OldFile(Path.Combine(folder, "q", "x.txt"))
-        Dim data(150 * 1024 - 1) As Byte
-        Call New Random(7).NextBytes(data)
-        File.WriteAllBytes(Path.Combine(folder, "gross.bin"), data)
+        BigOldFile(Path.Combine(folder, "gross.bin"))
         WithMainForm(Sub(form)
                          form.StartFolder_TextBox.Text = folder
                          form.ZielFolder_TextBox.Text = folder
@@ -151,7 +146,7 @@ Public Class ArchiveTests
                          ClickStart(form)
                      End Sub)
         Dim left As String() = Directory.GetFiles(folder, "*", SearchOption.AllDirectories)
-        Assert.Equal({"t.z01", "t.z02", "t.zip", "x.txt"}, left.Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray())
+        Assert.Equal({"t.z01", "t.z02", "t.zip", "x.txt"}, FileNames(left))
         Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(Path.Combine(folder, "t.zip"))
             Assert.Equal({"gross.bin", "x.txt"}, zip.EntryFileNames.OrderBy(Function(f) f).ToArray())
             Dim packed As New MemoryStream()

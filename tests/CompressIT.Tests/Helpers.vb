@@ -21,6 +21,19 @@ Friend Module Helpers
         Return fileName
     End Function
 
+    ''' <summary>Writes 150 KB of random bytes, more than two 64 KB segments, last modified long ago.</summary>
+    Friend Sub BigOldFile(ByVal fileName As String)
+        Dim data(150 * 1024 - 1) As Byte
+        Call New Random(7).NextBytes(data)
+        File.WriteAllBytes(fileName, data)
+        File.SetLastWriteTime(fileName, Now.AddDays(-70))
+    End Sub
+
+    ''' <summary>The names of the files without their folders, sorted.</summary>
+    Friend Function FileNames(ByVal files As String()) As String()
+        Return files.Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray()
+    End Function
+
     ''' <summary>
     ''' Shows the form's default instance, the one My.Application makes the main form, runs the
     ''' steps on it and closes it.
