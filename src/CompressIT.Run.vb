@@ -16,7 +16,6 @@ Partial Public Class CompressIT
         ' it, or end the run.
         On Error GoTo ERR_Button_Start
         Dim MyFile As String
-        Dim MyFolder, MyERMFolder As String
         Dim scan As Integer
 
         ' In automatic mode the start is logged, and the form closes after the run.
@@ -34,11 +33,6 @@ Partial Public Class CompressIT
         ProgressBar_Label.Text = My_ProgressBarFileFind_Text
         ProgressBar_Label.Visible = True
         Me.Refresh()
-
-        'Systemverzeichnis auslesen
-        Dim winDirPath As String = Environment.GetFolderPath(Environment.SpecialFolder.System)
-        winDirPath = Environment.SystemDirectory
-        winDirPath = Environment.GetEnvironmentVariable("WINDIR")
 
         ' The counters start from zero on every run; the summary below reports zipped of found.
         My_FileCount = 0
@@ -58,9 +52,7 @@ Partial Public Class CompressIT
                 My_Zipper.Comment = My_ZipComment_Text & " " & My_ZipCommentCreate_Text & " " & Date.Now.ToString("G")
             End If
             If CheckBox_SubFolder.Checked Then     'Subfolder mit enthalten
-                Dim files3() As String = Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.AllDirectories)
-                For Each file_name As String In files3
-                    MyFile = file_name
+                For Each MyFile In Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.AllDirectories)
                     ' The target archive and the tool's own log are skipped, so neither is packed
                     ' into the archive. The match is an exact, case-sensitive comparison of the
                     ' full path strings.
@@ -101,9 +93,7 @@ Partial Public Class CompressIT
                 Next
 
             Else
-                Dim files3() As String = Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.TopDirectoryOnly)
-                For Each file_name As String In files3
-                    MyFile = file_name
+                For Each MyFile In Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.TopDirectoryOnly)
                     If MyFile <> My_ArchivFile And MyFile <> My.Application.Info.DirectoryPath & "\CompressIT.log" Then
                         My_FileCount += 1
                         If File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked = True And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked = True And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked = True Then
@@ -130,7 +120,7 @@ Partial Public Class CompressIT
 
             ' This is the comment that gets saved. It replaces the one set when the archive was
             ' opened or created, and adds the start folder on a second line.
-            My_Zipper.Comment = My_ZipComment_Text & " " & My_ZipCommentCreate_Text & " " & Date.Now.ToString("G") & Chr(13) & Chr(10) & StartFolder_Label.Text & ": " & StartFolder_TextBox.Text
+            My_Zipper.Comment = My_ZipComment_Text & " " & My_ZipCommentCreate_Text & " " & Date.Now.ToString("G") & vbCrLf & StartFolder_Label.Text & ": " & StartFolder_TextBox.Text
 
             If CheckBox_SplitArchive.Checked Then
                 ' The box holds kilobytes, so "2048" gives segments of 2,097,152 bytes. Text that
@@ -162,11 +152,10 @@ Partial Public Class CompressIT
             If SingleZIP_ComboBox.SelectedIndex = 0 Then
                 If CheckBox_SubFolder.Checked Then     'Subfolder mit enthalten
 
-                    For Each myfile_x As String In Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.AllDirectories)
-                        MyERMFolder = myfile_x
+                    For Each MyFile In Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.AllDirectories)
                         ' Each archive sits next to its file and keeps the full name, so
                         ' "report.txt" becomes "report.txt.zip".
-                        My_ArchivFile = MyERMFolder & ".zip"
+                        My_ArchivFile = MyFile & ".zip"
                         If File.Exists(My_ArchivFile) And CheckBox_Replace.Checked = False Then
                             My_Zipper = ZipFile.Read(My_ArchivFile)
                             My_Zipper.Comment = My_ZipComment_Text & " " & My_ZipCommentUpdate_Text & " " & Date.Now.ToString("G")
@@ -183,25 +172,25 @@ Partial Public Class CompressIT
                         ' archives made by this mode on an earlier run are not packed again. The
                         ' file list is taken once when the loop starts, so archives written inside
                         ' this loop are not in it.
-                        If MyERMFolder <> My_ArchivFile And MyERMFolder <> My.Application.Info.DirectoryPath & "\CompressIT.log" And Microsoft.VisualBasic.Right(MyERMFolder, 4).ToUpper <> ".ZIP" Then
+                        If MyFile <> My_ArchivFile And MyFile <> My.Application.Info.DirectoryPath & "\CompressIT.log" And Microsoft.VisualBasic.Right(MyFile, 4).ToUpper <> ".ZIP" Then
 
                             My_FileCount += 1
-                            If File.GetLastWriteTime(MyERMFolder) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked = True And File.GetLastAccessTime(MyERMFolder) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked = True And File.GetCreationTime(MyERMFolder) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked = True Then
-                                CurrentFileZipper(MyERMFolder)
-                            ElseIf File.GetLastWriteTime(MyERMFolder) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And File.GetLastAccessTime(MyERMFolder) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And CheckBox_DateCreated.Checked = False Then
-                                CurrentFileZipper(MyERMFolder)
-                            ElseIf File.GetLastWriteTime(MyERMFolder) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And CheckBox_DateLastAccess.Checked = False And File.GetCreationTime(MyERMFolder) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
-                                CurrentFileZipper(MyERMFolder)
-                            ElseIf CheckBox_DateLastModify.Checked = False And File.GetLastAccessTime(MyERMFolder) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And File.GetCreationTime(MyERMFolder) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
-                                CurrentFileZipper(MyERMFolder)
-                            ElseIf File.GetLastWriteTime(MyERMFolder) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And CheckBox_DateLastAccess.Checked = False And CheckBox_DateCreated.Checked = False Then
-                                CurrentFileZipper(MyERMFolder)
-                            ElseIf CheckBox_DateLastModify.Checked = False And File.GetLastAccessTime(MyERMFolder) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And CheckBox_DateCreated.Checked = False Then
-                                CurrentFileZipper(MyERMFolder)
-                            ElseIf CheckBox_DateLastModify.Checked = False And CheckBox_DateLastAccess.Checked = False And File.GetCreationTime(MyERMFolder) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
-                                CurrentFileZipper(MyERMFolder)
+                            If File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked = True And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked = True And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked = True Then
+                                CurrentFileZipper(MyFile)
+                            ElseIf File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And CheckBox_DateCreated.Checked = False Then
+                                CurrentFileZipper(MyFile)
+                            ElseIf File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And CheckBox_DateLastAccess.Checked = False And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
+                                CurrentFileZipper(MyFile)
+                            ElseIf CheckBox_DateLastModify.Checked = False And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
+                                CurrentFileZipper(MyFile)
+                            ElseIf File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And CheckBox_DateLastAccess.Checked = False And CheckBox_DateCreated.Checked = False Then
+                                CurrentFileZipper(MyFile)
+                            ElseIf CheckBox_DateLastModify.Checked = False And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And CheckBox_DateCreated.Checked = False Then
+                                CurrentFileZipper(MyFile)
+                            ElseIf CheckBox_DateLastModify.Checked = False And CheckBox_DateLastAccess.Checked = False And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
+                                CurrentFileZipper(MyFile)
                             ElseIf CheckBox_DateLastModify.Checked = False And CheckBox_DateLastAccess.Checked = False And CheckBox_DateCreated.Checked = False Then
-                                CurrentFileZipper(MyERMFolder)
+                                CurrentFileZipper(MyFile)
                             End If
                         End If
                         ' A file that failed the date rules leaves a newly created archive empty,
@@ -216,9 +205,8 @@ Partial Public Class CompressIT
                     Next
 
                 Else
-                    For Each myfile_x As String In Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.TopDirectoryOnly)
-                        MyFolder = myfile_x
-                        My_ArchivFile = MyFolder & ".zip"
+                    For Each MyFile In Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.TopDirectoryOnly)
+                        My_ArchivFile = MyFile & ".zip"
                         If File.Exists(My_ArchivFile) And CheckBox_Replace.Checked = False Then
                             My_Zipper = ZipFile.Read(My_ArchivFile)
                             My_Zipper.Comment = My_ZipComment_Text & " " & My_ZipCommentUpdate_Text & " " & Date.Now.ToString("G")
@@ -231,25 +219,25 @@ Partial Public Class CompressIT
                             My_Zipper.MaxOutputSegmentSize = CDbl(SplitArchive_TextBox.Text) * 1024
                         End If
 
-                        If MyFolder <> My_ArchivFile And MyFolder <> My.Application.Info.DirectoryPath & "\CompressIT.log" And Microsoft.VisualBasic.Right(MyFolder, 4).ToUpper <> ".ZIP" Then
+                        If MyFile <> My_ArchivFile And MyFile <> My.Application.Info.DirectoryPath & "\CompressIT.log" And Microsoft.VisualBasic.Right(MyFile, 4).ToUpper <> ".ZIP" Then
 
                             My_FileCount += 1
-                            If File.GetLastWriteTime(MyFolder) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked = True And File.GetLastAccessTime(MyFolder) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked = True And File.GetCreationTime(MyFolder) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked = True Then
-                                CurrentFileZipper(MyFolder)
-                            ElseIf File.GetLastWriteTime(MyFolder) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And File.GetLastAccessTime(MyFolder) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And CheckBox_DateCreated.Checked = False Then
-                                CurrentFileZipper(MyFolder)
-                            ElseIf File.GetLastWriteTime(MyFolder) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And CheckBox_DateLastAccess.Checked = False And File.GetCreationTime(MyFolder) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
-                                CurrentFileZipper(MyFolder)
-                            ElseIf CheckBox_DateLastModify.Checked = False And File.GetLastAccessTime(MyFolder) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And File.GetCreationTime(MyFolder) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
-                                CurrentFileZipper(MyFolder)
-                            ElseIf File.GetLastWriteTime(MyFolder) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And CheckBox_DateLastAccess.Checked = False And CheckBox_DateCreated.Checked = False Then
-                                CurrentFileZipper(MyFolder)
-                            ElseIf CheckBox_DateLastModify.Checked = False And File.GetLastAccessTime(MyFolder) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And CheckBox_DateCreated.Checked = False Then
-                                CurrentFileZipper(MyFolder)
-                            ElseIf CheckBox_DateLastModify.Checked = False And CheckBox_DateLastAccess.Checked = False And File.GetCreationTime(MyFolder) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
-                                CurrentFileZipper(MyFolder)
+                            If File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked = True And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked = True And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked = True Then
+                                CurrentFileZipper(MyFile)
+                            ElseIf File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And CheckBox_DateCreated.Checked = False Then
+                                CurrentFileZipper(MyFile)
+                            ElseIf File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And CheckBox_DateLastAccess.Checked = False And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
+                                CurrentFileZipper(MyFile)
+                            ElseIf CheckBox_DateLastModify.Checked = False And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
+                                CurrentFileZipper(MyFile)
+                            ElseIf File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And CheckBox_DateLastAccess.Checked = False And CheckBox_DateCreated.Checked = False Then
+                                CurrentFileZipper(MyFile)
+                            ElseIf CheckBox_DateLastModify.Checked = False And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And CheckBox_DateCreated.Checked = False Then
+                                CurrentFileZipper(MyFile)
+                            ElseIf CheckBox_DateLastModify.Checked = False And CheckBox_DateLastAccess.Checked = False And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
+                                CurrentFileZipper(MyFile)
                             ElseIf CheckBox_DateLastModify.Checked = False And CheckBox_DateLastAccess.Checked = False And CheckBox_DateCreated.Checked = False Then
-                                CurrentFileZipper(MyFolder)
+                                CurrentFileZipper(MyFile)
                             End If
                         End If
                         If My_Zipper.Count > 0 Then
@@ -267,18 +255,16 @@ Partial Public Class CompressIT
                 ProgressBar.Refresh()
 
             ElseIf SingleZIP_ComboBox.SelectedIndex = 1 Then    'Subfolder mit eingebaut
-                Dim files2() As String
+                Dim PathParts() As String
                 If CheckBox_SubFolder.Checked Then
                     scan = 0
                     ' Every folder below the start folder, at any depth, gets an archive of only
                     ' the files directly inside it.
-                    For Each lordnername As String In Directory.GetDirectories(StartFolder_TextBox.Text, "*", System.IO.SearchOption.AllDirectories)
-                        Dim MySubFolder As String
-                        MySubFolder = lordnername
-                        files2 = Split(MySubFolder, Path.DirectorySeparatorChar)
+                    For Each MySubFolder As String In Directory.GetDirectories(StartFolder_TextBox.Text, "*", System.IO.SearchOption.AllDirectories)
+                        PathParts = Split(MySubFolder, Path.DirectorySeparatorChar)
                         ' The archive is named after the folder and placed inside it: for
                         ' "D:\Data\Reports" it is "D:\Data\Reports\Reports.zip".
-                        My_ArchivFile = MySubFolder & Path.DirectorySeparatorChar & files2(files2.Length - 1) & ".zip"
+                        My_ArchivFile = MySubFolder & Path.DirectorySeparatorChar & PathParts(PathParts.Length - 1) & ".zip"
                         If File.Exists(My_ArchivFile) And CheckBox_Replace.Checked = False Then
                             My_Zipper = ZipFile.Read(My_ArchivFile)
                             My_Zipper.Comment = My_ZipComment_Text & " " & My_ZipCommentUpdate_Text & " " & Date.Now.ToString("G")
@@ -286,32 +272,31 @@ Partial Public Class CompressIT
                             My_Zipper = New ZipFile
                             My_Zipper.Comment = My_ZipComment_Text & " " & My_ZipCommentCreate_Text & " " & Date.Now.ToString("G")
                         End If
-                        For Each myfile_x As String In Directory.GetFiles(MySubFolder, SuchString_TextBox.Text, System.IO.SearchOption.TopDirectoryOnly)
-                            MyERMFolder = myfile_x
+                        For Each MyFile In Directory.GetFiles(MySubFolder, SuchString_TextBox.Text, System.IO.SearchOption.TopDirectoryOnly)
                             If CheckBox_SplitArchive.Checked Then
                                 My_Zipper.MaxOutputSegmentSize = CDbl(SplitArchive_TextBox.Text) * 1024
                             End If
 
                             ' Only the folder's own archive is left out here; other .zip files in
                             ' the folder are packed like any other file.
-                            If MyERMFolder <> My_ArchivFile And MyERMFolder <> My.Application.Info.DirectoryPath & "\CompressIT.log" Then
+                            If MyFile <> My_ArchivFile And MyFile <> My.Application.Info.DirectoryPath & "\CompressIT.log" Then
                                 My_FileCount += 1
-                                If File.GetLastWriteTime(MyERMFolder) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked = True And File.GetLastAccessTime(MyERMFolder) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked = True And File.GetCreationTime(MyERMFolder) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked = True Then
-                                    CurrentFileZipper(MyERMFolder)
-                                ElseIf File.GetLastWriteTime(MyERMFolder) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And File.GetLastAccessTime(MyERMFolder) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And CheckBox_DateCreated.Checked = False Then
-                                    CurrentFileZipper(MyERMFolder)
-                                ElseIf File.GetLastWriteTime(MyERMFolder) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And CheckBox_DateLastAccess.Checked = False And File.GetCreationTime(MyERMFolder) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
-                                    CurrentFileZipper(MyERMFolder)
-                                ElseIf CheckBox_DateLastModify.Checked = False And File.GetLastAccessTime(MyERMFolder) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And File.GetCreationTime(MyERMFolder) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
-                                    CurrentFileZipper(MyERMFolder)
-                                ElseIf File.GetLastWriteTime(MyERMFolder) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And CheckBox_DateLastAccess.Checked = False And CheckBox_DateCreated.Checked = False Then
-                                    CurrentFileZipper(MyERMFolder)
-                                ElseIf CheckBox_DateLastModify.Checked = False And File.GetLastAccessTime(MyERMFolder) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And CheckBox_DateCreated.Checked = False Then
-                                    CurrentFileZipper(MyERMFolder)
-                                ElseIf CheckBox_DateLastModify.Checked = False And CheckBox_DateLastAccess.Checked = False And File.GetCreationTime(MyERMFolder) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
-                                    CurrentFileZipper(MyERMFolder)
+                                If File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked = True And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked = True And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked = True Then
+                                    CurrentFileZipper(MyFile)
+                                ElseIf File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And CheckBox_DateCreated.Checked = False Then
+                                    CurrentFileZipper(MyFile)
+                                ElseIf File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And CheckBox_DateLastAccess.Checked = False And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
+                                    CurrentFileZipper(MyFile)
+                                ElseIf CheckBox_DateLastModify.Checked = False And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
+                                    CurrentFileZipper(MyFile)
+                                ElseIf File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And CheckBox_DateLastAccess.Checked = False And CheckBox_DateCreated.Checked = False Then
+                                    CurrentFileZipper(MyFile)
+                                ElseIf CheckBox_DateLastModify.Checked = False And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And CheckBox_DateCreated.Checked = False Then
+                                    CurrentFileZipper(MyFile)
+                                ElseIf CheckBox_DateLastModify.Checked = False And CheckBox_DateLastAccess.Checked = False And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
+                                    CurrentFileZipper(MyFile)
                                 ElseIf CheckBox_DateLastModify.Checked = False And CheckBox_DateLastAccess.Checked = False And CheckBox_DateCreated.Checked = False Then
-                                    CurrentFileZipper(MyERMFolder)
+                                    CurrentFileZipper(MyFile)
                                 End If
 
 
@@ -346,11 +331,11 @@ Partial Public Class CompressIT
                 ' The start folder always gets its own archive of its direct files, whether or not
                 ' the subfolders were done above. For "D:\Data\Reports" the archive is
                 ' "D:\Data\Reports\Reports.zip".
-                files2 = Split(StartFolder_TextBox.Text, Path.DirectorySeparatorChar)
+                PathParts = Split(StartFolder_TextBox.Text, Path.DirectorySeparatorChar)
                 If Microsoft.VisualBasic.Right(StartFolder_TextBox.Text, 1) = Path.DirectorySeparatorChar Then
-                    My_ArchivFile = StartFolder_TextBox.Text & files2(files2.Length - 2) & ".zip"
+                    My_ArchivFile = StartFolder_TextBox.Text & PathParts(PathParts.Length - 2) & ".zip"
                 Else
-                    My_ArchivFile = StartFolder_TextBox.Text & Path.DirectorySeparatorChar & files2(files2.Length - 1) & ".zip"
+                    My_ArchivFile = StartFolder_TextBox.Text & Path.DirectorySeparatorChar & PathParts(PathParts.Length - 1) & ".zip"
                 End If
 
                 If File.Exists(My_ArchivFile) And CheckBox_Replace.Checked = False Then
@@ -362,30 +347,29 @@ Partial Public Class CompressIT
 
                 End If
 
-                For Each myfile_x As String In Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.TopDirectoryOnly)
-                    MyERMFolder = myfile_x
+                For Each MyFile In Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.TopDirectoryOnly)
                     If CheckBox_SplitArchive.Checked Then
                         My_Zipper.MaxOutputSegmentSize = CDbl(SplitArchive_TextBox.Text) * 1024
                     End If
 
-                    If MyERMFolder <> My_ArchivFile And MyERMFolder <> My.Application.Info.DirectoryPath & "\CompressIT.log" Then
+                    If MyFile <> My_ArchivFile And MyFile <> My.Application.Info.DirectoryPath & "\CompressIT.log" Then
                         My_FileCount += 1
-                        If File.GetLastWriteTime(MyERMFolder) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked = True And File.GetLastAccessTime(MyERMFolder) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked = True And File.GetCreationTime(MyERMFolder) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked = True Then
-                            CurrentFileZipper(MyERMFolder)
-                        ElseIf File.GetLastWriteTime(MyERMFolder) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And File.GetLastAccessTime(MyERMFolder) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And CheckBox_DateCreated.Checked = False Then
-                            CurrentFileZipper(MyERMFolder)
-                        ElseIf File.GetLastWriteTime(MyERMFolder) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And CheckBox_DateLastAccess.Checked = False And File.GetCreationTime(MyERMFolder) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
-                            CurrentFileZipper(MyERMFolder)
-                        ElseIf CheckBox_DateLastModify.Checked = False And File.GetLastAccessTime(MyERMFolder) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And File.GetCreationTime(MyERMFolder) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
-                            CurrentFileZipper(MyERMFolder)
-                        ElseIf File.GetLastWriteTime(MyERMFolder) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And CheckBox_DateLastAccess.Checked = False And CheckBox_DateCreated.Checked = False Then
-                            CurrentFileZipper(MyERMFolder)
-                        ElseIf CheckBox_DateLastModify.Checked = False And File.GetLastAccessTime(MyERMFolder) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And CheckBox_DateCreated.Checked = False Then
-                            CurrentFileZipper(MyERMFolder)
-                        ElseIf CheckBox_DateLastModify.Checked = False And CheckBox_DateLastAccess.Checked = False And File.GetCreationTime(MyERMFolder) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
-                            CurrentFileZipper(MyERMFolder)
+                        If File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked = True And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked = True And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked = True Then
+                            CurrentFileZipper(MyFile)
+                        ElseIf File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And CheckBox_DateCreated.Checked = False Then
+                            CurrentFileZipper(MyFile)
+                        ElseIf File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And CheckBox_DateLastAccess.Checked = False And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
+                            CurrentFileZipper(MyFile)
+                        ElseIf CheckBox_DateLastModify.Checked = False And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
+                            CurrentFileZipper(MyFile)
+                        ElseIf File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked And CheckBox_DateLastAccess.Checked = False And CheckBox_DateCreated.Checked = False Then
+                            CurrentFileZipper(MyFile)
+                        ElseIf CheckBox_DateLastModify.Checked = False And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked And CheckBox_DateCreated.Checked = False Then
+                            CurrentFileZipper(MyFile)
+                        ElseIf CheckBox_DateLastModify.Checked = False And CheckBox_DateLastAccess.Checked = False And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked Then
+                            CurrentFileZipper(MyFile)
                         ElseIf CheckBox_DateLastModify.Checked = False And CheckBox_DateLastAccess.Checked = False And CheckBox_DateCreated.Checked = False Then
-                            CurrentFileZipper(MyERMFolder)
+                            CurrentFileZipper(MyFile)
                         End If
 
 
@@ -417,9 +401,8 @@ Partial Public Class CompressIT
             If CheckBox_SubFolder.Checked Then
                 ' The total is counted once here, and the counter below rises for every listed
                 ' file, skipped or not, so the bar reaches 100 at the end; 3 of 12 shows 25.
-                Dim files2 As Integer = Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.AllDirectories).Length
-                For Each mylfdatei As String In Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.AllDirectories)
-                    MyFile = mylfdatei
+                Dim FileTotal As Integer = Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.AllDirectories).Length
+                For Each MyFile In Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.AllDirectories)
                     If MyFile <> My_ArchivFile And MyFile <> My.Application.Info.DirectoryPath & "\CompressIT.log" And My_FilesZipped.Contains(MyFile) Then
                         If File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked = True And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked = True And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked = True Then
                             CurrentFileDeleter(MyFile)
@@ -440,13 +423,12 @@ Partial Public Class CompressIT
                         End If
                     End If
                     My_FileCount += 1
-                    ProgressBar.Value = (My_FileCount * 100) / files2
+                    ProgressBar.Value = (My_FileCount * 100) / FileTotal
                 Next
             Else
                 'Kein Subfolder
-                Dim files2 As Integer = Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.TopDirectoryOnly).Length
-                For Each mylfdatei As String In Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.TopDirectoryOnly)
-                    MyFile = mylfdatei
+                Dim FileTotal As Integer = Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.TopDirectoryOnly).Length
+                For Each MyFile In Directory.GetFiles(StartFolder_TextBox.Text, SuchString_TextBox.Text, System.IO.SearchOption.TopDirectoryOnly)
                     If MyFile <> My_ArchivFile And MyFile <> My.Application.Info.DirectoryPath & "\CompressIT.log" And My_FilesZipped.Contains(MyFile) Then
                         If File.GetLastWriteTime(MyFile) < DateTimePicker_LastModify.Value And CheckBox_DateLastModify.Checked = True And File.GetLastAccessTime(MyFile) < DateTimePicker_LastAccess.Value And CheckBox_DateLastAccess.Checked = True And File.GetCreationTime(MyFile) < DateTimePicker_Created.Value And CheckBox_DateCreated.Checked = True Then
                             CurrentFileDeleter(MyFile)
@@ -467,7 +449,7 @@ Partial Public Class CompressIT
                         End If
                     End If
                     My_FileCount += 1
-                    ProgressBar.Value = (My_FileCount * 100) / files2
+                    ProgressBar.Value = (My_FileCount * 100) / FileTotal
                 Next
             End If
             ' Empty folders are removed only in single-archive mode, and folders below the start
@@ -572,7 +554,7 @@ ERR_Button_Start:
 
             ' For any other error, Retry repeats the failing statement and Ignore goes on with the
             ' next one. Abort ends the run at the common exit, like the file-size error.
-            Dim MyErrorMessage As Object = MsgBox(My_ErrorInModul & "Button_Start" & My_ErrorNumber & ":" & " " & Err.Number & "; " & My_ErrorDescription & ":" & " " & Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.AbortRetryIgnore, My_ErrorInModul & " " & "ButtonStart")
+            Dim MyErrorMessage As MsgBoxResult = MsgBox(My_ErrorInModul & "Button_Start" & My_ErrorNumber & ":" & " " & Err.Number & "; " & My_ErrorDescription & ":" & " " & Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.AbortRetryIgnore, My_ErrorInModul & " " & "ButtonStart")
             If MyErrorMessage = MsgBoxResult.Retry Then
                 ' If the cause persists, the same statement fails again and this dialog returns.
                 Resume
@@ -582,8 +564,6 @@ ERR_Button_Start:
             End If
             Err.Clear()
             GoTo END_Button_Start
-        Else
-
         End If
 
     End Sub
