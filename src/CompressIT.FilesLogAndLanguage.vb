@@ -32,7 +32,7 @@ Partial Public Class CompressIT
         ' Logging and counting come before the archive update, so a file whose update failed and
         ' was ignored is still logged and counted. Retry reruns only the failing statement, so the
         ' file is still counted once.
-        WriteLogFile(Now() & " - " & CType(My_LogFileCompressed_Text, String) & ": " & My_FileToZip)
+        WriteLogFile(Now() & " - " & My_LogFileCompressed_Text & ": " & My_FileToZip)
 
         'Alle zu zippenden Dateien werden gezählt - für Ausnahmefälle in denen sie Summe irgendwie verloren geht
         My_FileCountZipped = My_FileCountZipped + 1
@@ -99,17 +99,15 @@ Partial Public Class CompressIT
 ' marks success.
 L9_CurrentFileZipper:
 
-        ' MsgBox returns 4 for Retry, which reruns the failing statement, and 5 for Ignore, which
-        ' continues after it. Abort falls out of the Select and ends the sub. The other handlers
-        ' in this class work the same way.
+        ' Retry reruns the failing statement, and Ignore continues after it. Abort falls out of the
+        ' Select and ends the sub. The other handlers in this class work the same way.
         If Err.Number <> 0 Then
-            Select Case MsgBox(My_ErrorInModul & " CurrentFileZipper " & My_ErrorNumber & ": " & CType(Err.Number, String) & "; " & My_ErrorDescription & ": " & Err.Description, MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Critical, My_ErrorInModul & " CurrentFileZipper")
-                Case 4
+            Select Case MsgBox(My_ErrorInModul & " CurrentFileZipper " & My_ErrorNumber & ": " & Err.Number & "; " & My_ErrorDescription & ": " & Err.Description, MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Critical, My_ErrorInModul & " CurrentFileZipper")
+                Case MsgBoxResult.Retry
                     Resume
-                Case 5
+                Case MsgBoxResult.Ignore
                     Resume Next
             End Select
-        Else
         End If
 
     End Sub
@@ -119,42 +117,41 @@ L9_CurrentFileZipper:
     ''' leaves nothing to compress. The log line comes before the deletion, so it records the
     ''' attempt even if the deletion fails.
     ''' </summary>
-    Private Sub CurrentFileDeleter(ByVal My_FileToZip As String)
+    Private Sub CurrentFileDeleter(ByVal My_FileToDelete As String)
 
         '----------------------------------------------------------------
         'Löschen einer Datei
         'in das Recycle-Bin oder direkt - in den Papierkorb oder physikalisch
         '----------------------------------------------------------------
-        'Parameter:     My_FileToZip - komplette Pfadangabe der zu löschenden Datei
+        'Parameter:     My_FileToDelete - komplette Pfadangabe der zu löschenden Datei
         '
         'Übergabe:      keine
         '----------------------------------------------------------------
 
         On Error GoTo L9_CurrentFileDeleter
 
-        WriteLogFile(Now & " - " & My_LogFileDeleted_Text & ": " & My_FileToZip)
+        WriteLogFile(Now & " - " & My_LogFileDeleted_Text & ": " & My_FileToDelete)
         ' The File.Exists checks turn an already missing file into a silent no-op instead of an
         ' error.
         If CheckBox_RecycleBin.Checked = True Then
-            If File.Exists(My_FileToZip) Then
-                FileIO.FileSystem.DeleteFile(My_FileToZip, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+            If File.Exists(My_FileToDelete) Then
+                FileIO.FileSystem.DeleteFile(My_FileToDelete, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
             End If
         Else
-            If File.Exists(My_FileToZip) Then
-                FileIO.FileSystem.DeleteFile(My_FileToZip, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+            If File.Exists(My_FileToDelete) Then
+                FileIO.FileSystem.DeleteFile(My_FileToDelete, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
             End If
         End If
 
 L9_CurrentFileDeleter:
 
         If Err.Number <> 0 Then
-            Select Case MsgBox(My_ErrorInModul & " CurrentFileDeleter " & My_ErrorNumber & ": " & CType(Err.Number, String) & "; " & My_ErrorDescription & ": " & Err.Description, MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Critical, My_ErrorInModul & " CurrentFileDeleter")
-                Case 4
+            Select Case MsgBox(My_ErrorInModul & " CurrentFileDeleter " & My_ErrorNumber & ": " & Err.Number & "; " & My_ErrorDescription & ": " & Err.Description, MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Critical, My_ErrorInModul & " CurrentFileDeleter")
+                Case MsgBoxResult.Retry
                     Resume
-                Case 5
+                Case MsgBoxResult.Ignore
                     Resume Next
             End Select
-        Else
         End If
 
     End Sub
@@ -216,8 +213,8 @@ L9_CurrentFileDeleter:
                 WriteLogFile(Now() & " > " & My_LogFileWrite_Text & ": " & e.CurrentEntry.FileName)
                 ProgressBar_Label.Text = My_LogFileWrite_Text & ": " & e.CurrentEntry.FileName
             Else
-                WriteLogFile(Now() & " > " & My_LogFileWrite_Text & ": " & e.CurrentEntry.FileName & " (" & CType(e.EntriesSaved + 1, String) & "/" & CType(e.EntriesTotal, String) & ")")
-                ProgressBar_Label.Text = My_LogFileWrite_Text & ": " & e.CurrentEntry.FileName & " (" & CType(e.EntriesSaved + 1, String) & "/" & CType(e.EntriesTotal, String) & ")"
+                WriteLogFile(Now() & " > " & My_LogFileWrite_Text & ": " & e.CurrentEntry.FileName & " (" & (e.EntriesSaved + 1) & "/" & e.EntriesTotal & ")")
+                ProgressBar_Label.Text = My_LogFileWrite_Text & ": " & e.CurrentEntry.FileName & " (" & (e.EntriesSaved + 1) & "/" & e.EntriesTotal & ")"
             End If
             ' Repaints at once instead of waiting for the message loop, so the new label text
             ' shows before the entry is compressed.
@@ -231,13 +228,12 @@ L9_CurrentFileDeleter:
 L9_My_SaveProgress:
 
         If Err.Number <> 0 Then
-            Select Case MsgBox(My_ErrorInModul & " SaveProgress " & My_ErrorNumber & ": " & CType(Err.Number, String) & "; " & My_ErrorDescription & ": " & Err.Description, MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Critical, My_ErrorInModul & " SaveProgress")
-                Case 4
+            Select Case MsgBox(My_ErrorInModul & " SaveProgress " & My_ErrorNumber & ": " & Err.Number & "; " & My_ErrorDescription & ": " & Err.Description, MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Critical, My_ErrorInModul & " SaveProgress")
+                Case MsgBoxResult.Retry
                     Resume
-                Case 5
+                Case MsgBoxResult.Ignore
                     Resume Next
             End Select
-        Else
         End If
 
     End Sub
