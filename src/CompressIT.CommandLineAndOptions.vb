@@ -349,7 +349,7 @@ Partial Public Class CompressIT
 
         On Error GoTo Err_Handler
         Dim MyFolderDialog As New System.Windows.Forms.FolderBrowserDialog
-        Dim MyMsgBoxResult As Object
+        Dim MyMsgBoxResult As MsgBoxResult
 
 
         If Directory.Exists(StartFolder_TextBox.Text) Then

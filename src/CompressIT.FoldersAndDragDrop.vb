@@ -30,7 +30,7 @@ Partial Public Class CompressIT
 ErrorHandler:
         If Err.Number = 0 Then Exit Sub
 
-        Select Case MsgBox(My_ErrorInModul & " ZielFolder_Button" & " - " & My_ErrorNumber & ": " & CStr(Err.Number) & "; " & My_ErrorDescription & ": " & Err.Description, MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Critical, My_ErrorInModul & " ZielFolder_Button")
+        Select Case MsgBox(My_ErrorInModul & " ZielFolder_Button" & " - " & My_ErrorNumber & ": " & Err.Number & "; " & My_ErrorDescription & ": " & Err.Description, MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Critical, My_ErrorInModul & " ZielFolder_Button")
             Case vbAbort
 
             Case vbRetry
@@ -81,12 +81,10 @@ ErrorHandler:
     End Sub
     Private Sub ZIPFileName_TextBox_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles ZIPFileName_TextBox.DragDrop
         Dim objDropedArcFile() As String = e.Data.GetData(DataFormats.FileDrop)
-        Dim objDropedZielFile() As String = e.Data.GetData(DataFormats.FileDrop)
-        ' Both arrays hold the same dropped paths. LastIndexOf is zero-based and Left takes a
-        ' count, so the folder stops before the last separator: "C:\a\b.zip" gives index 4 and
-        ' folder "C:\a". The folder is set before the name so the existing-archive check below
-        ' sees the new folder.
-        ZielFolder_TextBox.Text = Strings.Left(objDropedZielFile(0), objDropedArcFile(0).LastIndexOf(Path.DirectorySeparatorChar))
+        ' LastIndexOf is zero-based and Left takes a count, so the folder stops before the last
+        ' separator: "C:\a\b.zip" gives index 4 and folder "C:\a". The folder is set before the
+        ' name so the existing-archive check below sees the new folder.
+        ZielFolder_TextBox.Text = Strings.Left(objDropedArcFile(0), objDropedArcFile(0).LastIndexOf(Path.DirectorySeparatorChar))
         ' Mid is one-based, so index + 2 starts just after the separator: "C:\a\b.zip" gives
         ' "b.zip".
         ZIPFileName_TextBox.Text = Mid(objDropedArcFile(0), objDropedArcFile(0).LastIndexOf(Path.DirectorySeparatorChar) + 2)
@@ -103,7 +101,7 @@ ErrorHandler:
 
         ' The button starts enabled, and each failed check below only disables it, so a later
         ' check never re-enables it.
-        Button_Start.Enabled = 1
+        Button_Start.Enabled = True
         ' Folder highlighting changes only while the first tab is selected; otherwise the colour
         ' stays as it was.
         If Directory.Exists(ZielFolder_TextBox.Text) And TabControl_Ziel.SelectedIndex = 0 Then ZielFolder_TextBox.BackColor = Color.White
@@ -111,7 +109,7 @@ ErrorHandler:
         ' The split size is checked only while splitting is on.
         If Not IsNumeric(SplitArchive_TextBox.Text) And CheckBox_SplitArchive.Checked Then
             SplitArchive_TextBox.BackColor = Color.Yellow
-            Button_Start.Enabled = 0
+            Button_Start.Enabled = False
         Else
             SplitArchive_TextBox.BackColor = Color.White
         End If
@@ -123,11 +121,9 @@ ErrorHandler:
             StartFolder_TextBox.BackColor = Color.White
         Else
             If Not Directory.Exists(StartFolder_TextBox.Text) Then StartFolder_TextBox.BackColor = Color.Yellow
-            Button_Start.Enabled = 0
+            Button_Start.Enabled = False
         End If
 
     End Sub
-#Region "Declaration"
-#End Region
 
 End Class
